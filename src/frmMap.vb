@@ -128,7 +128,7 @@ Public Class frmMap
 
         Try
             sSQL = ""
-            sSQL = sSQL & " SELECT tblSites.SiteName, tblMappings.tblSites_ID, tblMappings.DriveLetter, tblMappings.Path, tblMappings.Enabled, tblMappings.UseCredentials, tblMappings.UserName, tblMappings.UserPassword  "
+            sSQL = sSQL & " SELECT tblSites.SiteName, tblMappings.tblSites_ID, tblMappings.DriveLetter, tblMappings.Path, tblMappings.Enabled, tblMappings.UseCredentials, tblMappings.UserName, tblMappings.UserPassword, tblMappings.Persistent  "
             ' Because of the inner join, a mapping whose site row is missing returns no rows. In
             ' that case the controls keep their current values.
             sSQL = sSQL & " FROM tblSites INNER JOIN tblMappings ON tblSites.ID = tblMappings.tblSites_ID  "
@@ -225,8 +225,8 @@ Public Class frmMap
             Dim UpdateMode As Boolean = Not ((CDbl(lblID.Text) = 0))
             If Not UpdateMode Then
                 sSQL = sSQL & " INSERT INTO tblMappings "
-                sSQL = sSQL & "  ([DriveLetter], [Path], [UserName], [UserPassword], [Enabled], [UseCredentials], [tblSites_ID] )"
-                sSQL = sSQL & " VALUES (@DriveLetter, @Path, @UserName, @UserPassword, @Enabled, @UseCredentials, @tblSites_ID ) "
+                sSQL = sSQL & "  ([DriveLetter], [Path], [UserName], [UserPassword], [Enabled], [UseCredentials], [tblSites_ID], [Persistent] )"
+                sSQL = sSQL & " VALUES (@DriveLetter, @Path, @UserName, @UserPassword, @Enabled, @UseCredentials, @tblSites_ID, @Persistent ) "
             Else
                 sSQL = sSQL & " Update tblMappings Set "
                 sSQL = sSQL & "  [DriveLetter] = @DriveLetter "
@@ -236,6 +236,7 @@ Public Class frmMap
                 sSQL = sSQL & " , [Enabled] = @Enabled "
                 sSQL = sSQL & " , [UseCredentials] = @UseCredentials "
                 sSQL = sSQL & " , [tblSites_ID] = @tblSites_ID "
+                sSQL = sSQL & " , [Persistent] = @Persistent "
                 sSQL = sSQL & " Where ID = @ID "
             End If
 
@@ -253,6 +254,7 @@ Public Class frmMap
             ' This is a late-bound call on the selected combo item. If the item has no value
             ' member, or nothing is selected, it throws and the save returns False.
             oCommand.Parameters.AddWithValue("@tblSites_ID", cboSiteName.SelectedItem.value)
+            oCommand.Parameters.AddWithValue("@Persistent", chkPersistent.Checked)
             If UpdateMode Then
                 ' @ID is added last because the WHERE clause is the last placeholder in the UPDATE
                 ' text. An INSERT has no @ID, so it is only added in update mode.

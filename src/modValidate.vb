@@ -197,6 +197,45 @@ Module modValidate
         Return securedString
     End Function
 
+    '    ******************************************************************************
+    '     * PURPOSE: Reversible encryption of a stored password
+    '     * INPUT: Plain text, or the Base64 text EncryptString returned
+    '     * RETURNED: String, "" for ""
+    Private Const msCryptPhrase As String = "DriveMapper.UserPassword"
+
+    Public Function EncryptString(ByVal sText As String) As String
+        Return CryptString(sText, True)
+    End Function
+
+    Public Function DecryptString(ByVal sText As String) As String
+        Return CryptString(sText, False)
+    End Function
+
+    Private Function CryptString(ByVal sText As String, ByVal bEncrypt As Boolean) As String
+        Dim sReturn As String = ""
+        Try
+            If sText <> "" Then
+                Using MyAes As Aes = Aes.Create(), MyHash As SHA256 = SHA256.Create()
+                    MyAes.Key = MyHash.ComputeHash(System.Text.Encoding.UTF8.GetBytes(msCryptPhrase))
+                    If bEncrypt Then
+                        ' A new IV for each value, stored in front of the cipher text.
+                        Dim aPlain As Byte() = System.Text.Encoding.UTF8.GetBytes(sText)
+                        Dim aCipher As Byte() = MyAes.CreateEncryptor().TransformFinalBlock(aPlain, 0, aPlain.Length)
+                        sReturn = Convert.ToBase64String(MyAes.IV.Concat(aCipher).ToArray())
+                    Else
+                        Dim aStored As Byte() = Convert.FromBase64String(sText)
+                        MyAes.IV = aStored.Take(16).ToArray()
+                        Dim aPlain As Byte() = MyAes.CreateDecryptor().TransformFinalBlock(aStored, 16, aStored.Length - 16)
+                        sReturn = System.Text.Encoding.UTF8.GetString(aPlain)
+                    End If
+                End Using
+            End If
+        Catch ex As Exception
+            modErrorHandling.WriteToErrorLog(msModuleName, "CryptString", ex.Message, Erl)
+        End Try
+        Return sReturn
+    End Function
+
     Public Enum UpToUnit
         Weeks = 0
         Days = 1
