@@ -377,4 +377,20 @@ Module modWindows
         End Try
         Return bProcessRanSuccessful
     End Function
+    Public Function GetIPv4Addresses() As String
+        '     * RETURNED: the IPv4 addresses of this machine, one a line
+        Dim sReturn As String = ""
+        Try
+            For Each MyInterface As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces
+                For Each MyAddress As System.Net.NetworkInformation.UnicastIPAddressInformation In MyInterface.GetIPProperties.UnicastAddresses
+                    If MyAddress.Address.AddressFamily = AddressFamily.InterNetwork Then
+                        sReturn = sReturn & MyAddress.Address.ToString & vbCrLf
+                    End If
+                Next
+            Next
+        Catch ex As Exception
+            modErrorHandling.WriteToErrorLog(msModuleName, "GetIPv4Addresses", ex.Message, Erl)
+        End Try
+        Return sReturn
+    End Function
 End Module
