@@ -152,14 +152,12 @@ Public Class frmMap
                 End While
             End If
 
-            mbOK = True
-
         Catch ex As Exception
-            ' A failure here is only printed to the debug output and not written to the error log.
-            Debug.Print(ex.Message)
+            WriteToErrorLog(msModuleName, "LoadTheRecord", ex.Message, Erl())
         Finally
             oCommand.Dispose()
             oCommand = Nothing
+            If oData IsNot Nothing Then oData.Close()
             oData = Nothing
         End Try
     End Function

@@ -128,8 +128,7 @@ Namespace Global.System.Data.OleDb
     End Class
 
     ''' <summary>
-    ''' Holds the rows it was given, so that the SQLite reader is closed at once, as the program
-    ''' never closes a reader.
+    ''' Holds the rows it was given, so that the SQLite reader is closed at once; Close lets them go.
     ''' </summary>
     Public Class OleDbDataReader
         Private mNames As New List(Of String)
@@ -157,6 +156,10 @@ Namespace Global.System.Data.OleDb
             miRow += 1
             Return miRow < mRows.Count
         End Function
+
+        Public Sub Close()
+            mRows.Clear()
+        End Sub
 
         Default Public ReadOnly Property Item(ByVal iIndex As Integer) As Object
             Get

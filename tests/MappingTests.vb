@@ -48,7 +48,7 @@ Public Class MappingTests
     End Sub
 
     <Fact>
-    Public Sub AddMapping_WithAnEmptyPath_StaysOpenAndStoresNothing()
+    Public Sub AddMapping_WithAnEmptyPath_StaysOpenAndStoresNothing_AndCancelReportsNoChange()
         NewMapping("", Sub(map)
                            Assert.True(map.Visible)
                            Assert.Equal(Color.LightPink, map.txtPath.BackColor)
@@ -56,6 +56,11 @@ Public Class MappingTests
 
         Assert.Empty(Rows("tblMappings"))
         Assert.Equal(0, Main.ListView1.Items.Count)
+
+        Dim dialog = Global.DriveMapper.My.MyProject.Forms.frmMap
+        Dim changed = True
+        WhileShown(Function(f) f Is dialog, Sub(f) dialog.cmdCancel.PerformClick(), Sub() changed = dialog.LoadTheForm(0, Main))
+        Assert.False(changed)
     End Sub
 
     <Fact>
