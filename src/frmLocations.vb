@@ -76,6 +76,7 @@ Public Class frmLocations
             Call WriteToErrorLog(msModuleName, "LoadTheList", ex.Message, intErrorLine)
         Finally
             Me.Cursor = Cursors.Default
+            If myResults IsNot Nothing Then myResults.Close()
             myResults = Nothing
             daMyList.Dispose()
             daMyList = Nothing
@@ -145,9 +146,8 @@ Public Class frmLocations
 
                 Dim strIPtoCheck As String = ListView1.SelectedItems(0).SubItems(2).Text
                 Dim strIPsToday As String = GetIPv4Addresses()
-                ' Matches when the site IP appears anywhere in the text GetIPv4Addresses returns,
-                ' as a substring test.
-                If strIPsToday.Contains(strIPtoCheck) Then
+                ' Matches when the site IP is one of the lines GetIPv4Addresses returns, whole.
+                If (vbCrLf & strIPsToday).Contains(vbCrLf & strIPtoCheck & vbCrLf) Then
                     ListView1.SelectedItems(0).SubItems(2).BackColor = Color.LightGreen
                 Else
                     ListView1.SelectedItems(0).SubItems(2).BackColor = Color.LightPink

@@ -312,6 +312,7 @@ Module modControls
 
         Finally
 
+            If MyRdr IsNot Nothing Then MyRdr.Close()
             MyRdr = Nothing
 
             MyCmd.Dispose()

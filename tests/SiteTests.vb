@@ -106,18 +106,19 @@ Public Class SiteTests
     End Sub
 
     <Fact>
-    Public Sub CheckNow_TurnsThisMachinesSiteGreenAndAnotherPink()
+    Public Sub CheckNow_TurnsThisMachinesSiteGreenAndAnotherPink_EvenWhenPartOfThisMachinesAddress()
         AddSite("Office", "127.0.0.1")
         AddSite("Branch", "192.0.2.44")
+        AddSite("Near", "27.0.0.1")
 
         WithSiteList(
             Sub()
-                For Each name In {"Office", "Branch"}
+                For Each name In {"Office", "Branch", "Near"}
                     SelectSite(name)
                     Sites.CheckNowToolStripMenuItem.PerformClick()
                 Next
                 Dim colours = Sites.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).BackColor)
-                Assert.Equal({Color.LightPink, Color.LightGreen}, colours)
+                Assert.Equal({Color.LightPink, Color.LightPink, Color.LightGreen}, colours)
             End Sub)
     End Sub
 End Class
