@@ -256,7 +256,7 @@ Public Module modDatabases
                     oReturn = oValue
                 Else
                     'String, date, boolean
-                    If oValue = "" Then
+                    If oValue.ToString = "" Then
                         If DoubleQuoteBlanks = True Then
                             oReturn = """" & """" & """"
                         Else
@@ -444,10 +444,11 @@ Public Module modDatabases
             Dim sSQL As String = ""
             sSQL += " SELECT * "
             sSQL += " FROM tblAccountingSummary  "
-            sSQL += " WHERE (((tblAccountingSummary.tblCompanies_ID) = " & CompanyID & ") AND ((tblAccountingSummary.Entry_Date) = #" & dDate & "#)) "
+            sSQL += " WHERE (((tblAccountingSummary.tblCompanies_ID) = " & CompanyID & ") AND ((tblAccountingSummary.Entry_Date) = @Entry_Date)) "
 
             'execute the SQL
             MyCommand = New OleDb.OleDbCommand(sSQL, db)
+            MyCommand.Parameters.AddWithValue("@Entry_Date", dDate)
             MyReader = MyCommand.ExecuteReader
 
             'read each line of the resultset
@@ -464,6 +465,7 @@ Public Module modDatabases
             'clean up
             MyCommand.Dispose()
             MyCommand = Nothing
+            If MyReader IsNot Nothing Then MyReader.Close()
             MyReader = Nothing
         End Try
         Return lID
@@ -616,9 +618,10 @@ Public Module modDatabases
     Public Function AddRelationshipToDatabase(ByVal ForeignTable As String, ByVal ReferenceTable As String, ByVal sRelationshipName As String, ByVal ForeignKeyField As String, ByVal ReferenceField As String, Optional ByVal CascadeDelete As Boolean = False, Optional ByVal CascadeUpdate As Boolean = False, Optional ByVal MyDatabase As OleDbConnection = Nothing) As Boolean
         Dim bSuccess As Boolean = Nothing
         Try
-            If ConnectToDatabase(db) = True Then
+            If MyDatabase Is Nothing = True Then MyDatabase = db
+            If ConnectToDatabase(MyDatabase) = True Then
                 Using MyCommand As New OleDbCommand
-                    MyCommand.Connection = db
+                    MyCommand.Connection = MyDatabase
                     Dim sSQL As String = ""
                     sSQL &= " ALTER TABLE " & ForeignTable & " "
                     sSQL &= " ADD CONSTRAINT " & sRelationshipName & " "
@@ -754,7 +757,7 @@ Public Module modDatabases
             AddTotblFieldSelector("AAAAAA", "AAAAA", "AAAAA", True)
             AddTotblFieldSelector("AAAAAA", "AAAAA", "AAAAA", True)
 
-
+            bSuccess = True
         Catch ex As Exception
         End Try
         Return bSuccess
@@ -774,9 +777,9 @@ Public Module modDatabases
         Dim MyCommand As New OleDb.OleDbCommand
         Try
             Dim sSQL As String = ""
-            sSQL &= " INSERT INTO tblCompanies "
-            sSQL &= "  ([Company_Name], [Unique_Number], [Reference_Number], [Clearview_Name], [Path_Import], [Path_Export] )"
-            sSQL &= " VALUES (@Company_Name, @Unique_Number, @Reference_Number, @Clearview_Name, @Path_Import, @Path_Export) "
+            sSQL &= " INSERT INTO tblFieldSelector "
+            sSQL &= "  ([Field_Name], [English_Description], [French_Description], [Selected] )"
+            sSQL &= " VALUES (@Field_Name, @English_Description, @French_Description, @Selected) "
             MyCommand = New OleDb.OleDbCommand(sSQL, db)
             MyCommand.Parameters.AddWithValue("@Field_Name", Field_Name)
             MyCommand.Parameters.AddWithValue("@English_Description", English_Description)

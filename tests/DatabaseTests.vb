@@ -33,6 +33,15 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub FullSQLFromCommand_WritesADateParameterAsItsText()
+        Dim command As Object = GetType(frmMain).Assembly.CreateInstance("System.Data.OleDb.OleDbCommand")
+        command.CommandText = "SELECT * FROM tblSites WHERE Changed = @Changed"
+        command.Parameters.AddWithValue("@Changed", #3/4/2026 5:06:07 AM#)
+
+        Assert.Equal("SELECT * FROM tblSites WHERE Changed = 2026-03-04 05:06:07", ReturnFullSQLFromCommand(command))
+    End Sub
+
+    <Fact>
     Public Sub AFailingCall_WritesItsLineToTheErrorLog()
         Assert.False(XMLToDatatable(Folder & "\missing.xml", New DataTable))
 
