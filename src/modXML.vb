@@ -7,8 +7,8 @@ Module modXML
 
     Public Function XMLToListView(ByVal MyList As ListView, ByVal XmlFile As String, Optional bShowReported As Boolean = True, Optional ByRef ds As DataSet = Nothing) As Boolean
         'function to load from a listview control from an xml file
-        Dim lRow As Short
-        Dim lCol As Short
+        Dim lRow As Integer
+        Dim lCol As Integer
         Dim LI As ListViewItem
         Dim bResult As Boolean = False
         Dim bSelfCreated As Boolean = True
@@ -22,19 +22,15 @@ Module modXML
             ds.ReadXml(XmlFile)
             If ds.Tables(0).Rows.Count > 0 Then
                 MyList.Items.Clear()
-                ' lRow is a Short, so a file with more than 32768 rows overflows at the loop bound
-                ' and the call returns False.
                 For lRow = 0 To (ds.Tables(0).Rows.Count - 1)
                     If bShowReported Then
                         LI = New ListViewItem
                         LI.Text = ds.Tables(0).Rows(lRow)(0).ToString
                         For lCol = 1 To (ds.Tables(0).Columns.Count - 1)
                             LI.SubItems.Add(ds.Tables(0).Rows(lRow)(lCol).ToString)
-                            ' The result becomes True only for a row with at least one subitem
-                            ' column. A single-column file fills the list but returns False.
-                            bResult = True
                         Next
                         MyList.Items.Add(LI)
+                        bResult = True
                     Else
                         ' Only rows whose twelfth column is "0" are shown. A file with fewer than
                         ' twelve columns throws here, which returns False after the list has
@@ -44,9 +40,9 @@ Module modXML
                             LI.Text = ds.Tables(0).Rows(lRow)(0).ToString
                             For lCol = 1 To (ds.Tables(0).Columns.Count - 1)
                                 LI.SubItems.Add(ds.Tables(0).Rows(lRow)(lCol).ToString)
-                                bResult = True
                             Next
                             MyList.Items.Add(LI)
+                            bResult = True
                         End If
                     End If
                 Next
