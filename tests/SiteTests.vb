@@ -106,7 +106,7 @@ Public Class SiteTests
     End Sub
 
     <Fact>
-    Public Sub CheckNow_TurnsThisMachinesSiteGreenAndAnotherPink_EvenWhenPartOfThisMachinesAddress()
+    Public Sub CheckNow_TurnsThisMachinesSiteGreen_AnotherAndAPartOfThisMachinesAddressPink()
         AddSite("Office", "127.0.0.1")
         AddSite("Branch", "192.0.2.44")
         AddSite("Near", "27.0.0.1")
