@@ -138,7 +138,6 @@ Public Class frmMap
             oCommand = New OleDb.OleDbCommand(sSQL, db)
             oData = oCommand.ExecuteReader()
 
-            Dim iRecCt As Integer = 0
             If oData.HasRows Then
                 While oData.Read()
                     cboDriveToMap.Text = oData.Item("DriveLetter").ToString()
@@ -220,7 +219,7 @@ Public Class frmMap
             ' lblID holds the record ID passed to LoadTheForm. Zero means a new row, so the first
             ' branch runs an INSERT. Any other value runs an UPDATE on that row, for example ID 12
             ' gives "WHERE ID = 12". Text that is not a number throws, and the save returns False.
-            Dim UpdateMode As Boolean = Not ((CDbl(lblID.Text) = 0))
+            Dim UpdateMode As Boolean = (CDbl(lblID.Text) <> 0)
             If Not UpdateMode Then
                 sSQL = sSQL & " INSERT INTO tblMappings "
                 sSQL = sSQL & "  ([DriveLetter], [Path], [UserName], [UserPassword], [Enabled], [UseCredentials], [tblSites_ID], [Persistent] )"
@@ -285,7 +284,7 @@ Public Class frmMap
     ''' This only changes the colours of the user and password boxes. Both stay editable and are
     ''' saved regardless of this checkbox.
     ''' </summary>
-    Private Sub chkAsElevated_CheckedChanged(sender As Object, e As EventArgs) Handles chkUseCrednetials.CheckedChanged
+    Private Sub chkUseCrednetials_CheckedChanged(sender As Object, e As EventArgs) Handles chkUseCrednetials.CheckedChanged
         If chkUseCrednetials.Checked Then
             txtUser.BackColor = SystemColors.Window
             txtPassword.BackColor = SystemColors.Window
