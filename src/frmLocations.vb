@@ -31,12 +31,11 @@ Public Class frmLocations
     Private Function LoadTheList(ByRef MyList As ListView) As Boolean
         LoadTheList = False
 
-        Dim daMyList As New OleDbCommand
+        Dim MyCommand As New OleDbCommand
 
         Me.Cursor = Cursors.WaitCursor
 
         Dim myResults As OleDbDataReader
-        Dim intErrorLine As Integer
 
         Try
 
@@ -47,9 +46,9 @@ Public Class frmLocations
             strSQL += " FROM tblSites "
             strSQL += " ORDER BY SiteName "
 
-            daMyList = New OleDbCommand(strSQL, db)
+            MyCommand = New OleDbCommand(strSQL, db)
 
-            myResults = daMyList.ExecuteReader()
+            myResults = MyCommand.ExecuteReader()
 
             If myResults.HasRows Then
                 While myResults.Read
@@ -73,13 +72,13 @@ Public Class frmLocations
 
             lblListCount.Text = MyList.Items.Count
         Catch ex As Exception
-            Call WriteToErrorLog(msModuleName, "LoadTheList", ex.Message, intErrorLine)
+            Call WriteToErrorLog(msModuleName, "LoadTheList", ex.Message, Erl())
         Finally
             Me.Cursor = Cursors.Default
             If myResults IsNot Nothing Then myResults.Close()
             myResults = Nothing
-            daMyList.Dispose()
-            daMyList = Nothing
+            MyCommand.Dispose()
+            MyCommand = Nothing
         End Try
     End Function
 
