@@ -277,7 +277,7 @@ Public Class frmMap
     End Sub
 
     Private Sub cmdBrowse_Click(sender As Object, e As EventArgs) Handles cmdBrowse.Click
-        BrowseMyFolder2(FolderBrowserDialog1, txtPath.Text)
+        BrowseMyFolder(FolderBrowserDialog1, txtPath.Text)
     End Sub
 
     ''' <summary>

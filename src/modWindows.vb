@@ -26,8 +26,7 @@ Module modWindows
             Dim searcher As New ManagementObjectSearcher(query)
             For Each mo As ManagementObject In searcher.Get
                 Dim dDate As DateTime = ManagementDateTimeConverter.ToDateTime(mo.Properties("LastBootUpTime").Value.ToString)
-                Dim lDiff As Long = DateDiff(DateInterval.Second, dDate, Now)
-                lSeconds = lDiff
+                lSeconds = DateDiff(DateInterval.Second, dDate, Now)
             Next 'oBject in searcher.Get
 
         Catch ex As Exception
@@ -41,7 +40,7 @@ Module modWindows
 #Region "Directory Functions"
     Private msPath As String
     Private mbRecursive As Boolean
-    Private mSize As Long = CLng(0)
+    Private mSize As Long = 0
 
     Public Function DirectorySize(ByVal sPath As String, ByVal bRecursive As Boolean) As Long
         Try
@@ -56,7 +55,7 @@ Module modWindows
             End While
         Catch ex As Exception
             modErrorHandling.WriteToErrorLog(msModuleName, "DirectorySize", ex.Message, Erl())
-            Return CLng(0)
+            Return 0
         End Try
         Return mSize
     End Function
@@ -65,7 +64,6 @@ Module modWindows
     End Sub
     Private Function SizeOfFolder(ByVal sPath As String, ByVal bRecursive As Boolean) As Long
         Dim lSize As Long = 0
-        Dim iFolders As Integer = 0
         Dim di As New IO.DirectoryInfo(sPath)
         Try
 
@@ -82,7 +80,6 @@ Module modWindows
                 'list all the directories
                 For Each drc In diar2
                     lSize = lSize + SizeOfFolder(drc.FullName, True)
-                    iFolders = iFolders + 1
                 Next
             End If
         Catch ex As FileNotFoundException
@@ -192,7 +189,7 @@ Module modWindows
         Return bReturn
     End Function
 
-    Public Function BrowseMyFolder2(ByRef folderDlg As FolderBrowserDialog,
+    Public Function BrowseMyFolder(ByRef folderDlg As FolderBrowserDialog,
                                     ByRef sSelectedPath As String) As Boolean
 
         '     * CREATED: 1.0.0
