@@ -499,7 +499,6 @@ Public Module modDatabases
     Public Function EntriesToDataTable(ByRef dt As DataTable, ByVal sTableName As String, Optional ByVal ID As Long = -1) As Boolean
         Dim bSuccess As Boolean = Nothing
         Dim MyCommand As New OleDb.OleDbCommand
-        Dim MyReader As OleDb.OleDbDataReader                                    'set the datareader for reading from the database
         Dim sSQL As String = Nothing
 
         Try
@@ -539,7 +538,6 @@ Public Module modDatabases
         Finally
             MyCommand.Dispose()
             MyCommand = Nothing
-            MyReader = Nothing
         End Try
 
         Return bSuccess

@@ -13,7 +13,7 @@ Module modValidate
 
 
     Public Function MakeZeroIfNull(ByVal oValue As Object, Optional ByVal ValueIfNull As Object = "") As Double
-        Dim myValue As Double = CDbl(0)
+        Dim myValue As Double = 0
         Try
             If oValue Is Nothing Then
                 'LEAVE AS  ZERO
@@ -115,14 +115,14 @@ Module modValidate
             'Determine the total number of weeks represented by the seconds
             'Create the string
 
-            If ShowUpTo <= 0 Then
+            If ShowUpTo <= UpToUnit.Weeks Then
                 rtnWeeks = timeLeft \ 604800
                 'Determine the number of seconds left over after the number of weeks
                 timeLeft = timeLeft Mod 604800
                 sReturn = sReturn & rtnWeeks & " w, "
             End If
 
-            If ShowUpTo <= 1 Then
+            If ShowUpTo <= UpToUnit.Days Then
                 'Determine the total number of days represented by the seconds
                 rtnDays = timeLeft \ 86400
 
@@ -132,14 +132,14 @@ Module modValidate
                 sReturn = sReturn & rtnDays & " d, "
             End If
 
-            If ShowUpTo <= 2 Then
+            If ShowUpTo <= UpToUnit.Hours Then
                 rtnHours = timeLeft \ 3600
                 'Determine the number of seconds left over after the number of hours
                 timeLeft = timeLeft Mod 3600
                 'Create the string
                 sReturn = sReturn & rtnHours & " h, "
             End If
-            If ShowUpTo <= 3 Then
+            If ShowUpTo <= UpToUnit.Minutes Then
                 'Determine the total number of minutes represented by the seconds
                 rtnMinutes = timeLeft \ 60
                 'Create the string
