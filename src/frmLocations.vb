@@ -91,7 +91,7 @@ Public Class frmLocations
                 mbOK = True
             End If
         Catch ex As Exception
-            Call WriteToErrorLog(msModuleName, "cmdEdit_Click", ex.Message, Erl())
+            Call WriteToErrorLog(msModuleName, "cmdNew_Click", ex.Message, Erl())
         Finally
             lblListCount.Text = ListView1.Items.Count
         End Try

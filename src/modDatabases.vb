@@ -158,7 +158,7 @@ Public Module modDatabases
 
 
     '----------------------------------------------------------------------------
-    ' Name: DataType
+    ' Name: DataTypeName
     ' Parameters: ....
     ' Returns: 
     '

@@ -73,7 +73,7 @@ Module modValidate
                 MyControl.PasswordChar = ""
             End If
         Catch ex As Exception
-            modErrorHandling.WriteToErrorLog(msModuleName, "SowOrHidePassword", ex.Message, Erl)
+            modErrorHandling.WriteToErrorLog(msModuleName, "ShowOrHidePassword", ex.Message, Erl)
         End Try
     End Sub
 
@@ -152,7 +152,7 @@ Module modValidate
             sReturn = sReturn & rtnSeconds & " s"
 
         Catch ex As Exception
-            modErrorHandling.WriteToErrorLog(msModuleName, "UpTimeInText", ex.Message, Erl)
+            modErrorHandling.WriteToErrorLog(msModuleName, "SecondsToText", ex.Message, Erl)
         End Try
         Return sReturn
     End Function
